@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmEntry
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmEntry_Load(sender As Object, e As EventArgs)
+    Private Sub frmEntry_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         btnFlag(Me)
 

@@ -167,7 +167,7 @@ Partial Public Class frmEntry
             Dim dbTime = System.Text.Encoding.Default.GetString(dr.Rows(0).Item("Timestamp"))
             If timeStamp.Equals(dbTime) Then
 
-                Dim c As String = MsgBox(msg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, msg.fGetmessageType("YESNODEL"))
+                Dim c As String = MsgBox(SysMsg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, SysMsg.fGetmessageType("YESNODEL"))
                 If c = vbYes Then
                     btnFlag(Me)
 
@@ -507,6 +507,7 @@ Partial Public Class frmEntry
             DAL.executeMultiQuery(commandCollection)
         Else
 
+            DAL.transacResult = False
             ShowMessageBox("MULTIUSER", "", "")
         End If
 

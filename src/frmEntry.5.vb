@@ -225,7 +225,7 @@ Partial Public Class frmEntry
         If e.KeyCode = Keys.Enter Then TxtInvoiceDate.Select()
     End Sub
 
-    Private Sub frmEntry_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmEntry_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is refused while btnSave is enabled, meaning an edit is still open.
         If btnSave.Enabled = True Then
             ShowMessageBox("CANCELEDIT", "", "")
