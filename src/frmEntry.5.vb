@@ -143,8 +143,8 @@ Partial Public Class frmEntry
 
 
             CbInvoYear.SelectedValue = sYear
-            ' The month is passed as an Integer, so "03" selects value 3.
-            CbInvoMonth.SelectedValue = CInt(sMonth)
+            ' The month list's values have no leading zero, so "03" selects value "3".
+            CbInvoMonth.SelectedValue = CInt(sMonth).ToString
             TxtInvoNo.Text = sInvoiceNo
             ' This replaces the prefix set from IncludeTaxFlag above, so an edited document always
             ' shows its stored FPNo prefix.
