@@ -1,0 +1,114 @@
+Imports System.Collections.Concurrent
+Imports System.Configuration
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs test steps on one UI thread, where the program's default form instances live, and answers
+''' every message box with its first button (OK or Yes), keeping its text.
+''' </summary>
+Public Module Ui
+
+    Private ReadOnly steps As New BlockingCollection(Of Action)
+    Private started As Boolean
+    Private ReadOnly shown As New List(Of String)
+    Private ReadOnly flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Public ReadOnly Property Forms As Object
+        Get
+            Return Global.AC103DNCN.My.MyProject.Forms
+        End Get
+    End Property
+
+    Public ReadOnly Property Search As frmSearch
+        Get
+            Return Global.AC103DNCN.My.MyProject.Forms.frmSearch
+        End Get
+    End Property
+
+    Public ReadOnly Property Entry As frmEntry
+        Get
+            Return Global.AC103DNCN.My.MyProject.Forms.frmEntry
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Runs the step on the UI thread with every form of an earlier step closed and the given user
+    ''' signed in; returns the texts of the message boxes it showed.
+    ''' </summary>
+    Public Function Run(ByVal user As String, ByVal stepToRun As Action) As List(Of String)
+        If Not started Then
+            started = True
+            Dim t As New Thread(Sub()
+                                    For Each a As Action In steps.GetConsumingEnumerable()
+                                        a()
+                                    Next
+                                End Sub) With {.IsBackground = True}
+            t.SetApartmentState(ApartmentState.STA)
+            t.Start()
+        End If
+        Dim failure As Exception = Nothing
+        Dim finished As New ManualResetEventSlim
+        steps.Add(Sub()
+                      Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+                      AddHandler timer.Tick, AddressOf AnswerMessageBoxes
+                      Try
+                          For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                              f.Dispose()
+                          Next
+                          shown.Clear()
+                          ConnectionString = ConfigurationManager.ConnectionStrings("AC03DNCN").ConnectionString
+                          strUserLogin = user
+                          strAdminStatus = If(user = "ADMIN", "Y", "N")
+                          DNCNUmber = Nothing
+                          timer.Start()
+                          stepToRun()
+                          Application.DoEvents()
+                      Catch ex As Exception
+                          failure = ex
+                      Finally
+                          timer.Dispose()
+                          finished.Set()
+                      End Try
+                  End Sub)
+        finished.Wait()
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
+        Return New List(Of String)(shown)
+    End Function
+
+    Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                shown.Add(CStr(f.GetType().GetField("msgbox_text", flags).GetValue(f)))
+                CType(f.GetType().GetField("buttons", flags).GetValue(f), Button())(0).PerformClick()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Raises a control's event through its protected On... method, as the user would.</summary>
+    Public Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, flags).Invoke(target, {e})
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Enter(ByVal target As Control)
+        Raise(target, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    Public Sub Click(ByVal button As Button)
+        Assert.True(button.Enabled, button.Name & " is disabled")
+        button.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Picks a combo entry by its value, as a pick from the list commits it.</summary>
+    Public Sub Pick(ByVal combo As ComboBox, ByVal value As String)
+        combo.SelectedValue = value
+        Raise(combo, "OnSelectionChangeCommitted", EventArgs.Empty)
+    End Sub
+
+    Public Function Query(ByVal sql As String) As DataTable
+        Return DAL.GetDataTable(sql)
+    End Function
+
+End Module
