@@ -1,5 +1,5 @@
 -- A few rows in each table (T-SQL): one admin and one plain user, the system messages, the
--- program's freeze flag (N), masters, returns, adjustments and four notes: DCN2611002 has a
+-- program's freeze flag (N), masters, returns, adjustments and five notes: DCN2611002 has a
 -- receipt on a line and DCN2611003 is inactive.
 INSERT INTO SYS_User VALUES ('ADMIN', 'Administrator', 'Y', 'Y'), ('USER1', 'Budi Santoso', 'N', 'Y');
 INSERT INTO SYS_Program VALUES ('AC03DNCN', 'Debit / Credit Note', 'N');
@@ -45,10 +45,14 @@ INSERT INTO ACT_DNCN_Header (InvoiceNo, PostPer, FPNo, InvoiceDate, APARFLAG, Cu
   500000, 0, 50000, 550000, 'N', 'ADMIN', '2026-11-20 11:00:00.000'),
  ('DCN2612001', '202612', '010.0004', '2026-12-01 00:00:00.000', 'AR', 'C002', 'CV Sinar Abadi', '', '', 'EXPORT', 'Jl. Pemuda 7', '', '', '',
   'Surabaya', 'Jawa Timur', '60271', 'Sari', 'I', '', '', 'ADJ-001', 'IDR', '2027-01-15 00:00:00.000', 'MDR-002', 'Bank Mandiri', 'Jl. Gatot Subroto 36, Jakarta',
-  250000, 0, 25000, 275000, 'Y', 'USER1', '2026-12-01 08:00:00.000');
+  250000, 0, 25000, 275000, 'Y', 'USER1', '2026-12-01 08:00:00.000'),
+ ('DCN2612002', '202612', '010.0005', '2026-12-03 00:00:00.000', 'AP', '', '', 'S001', 'PT Baja Prima', '', 'Jl. Industri 1', 'Kawasan MM2100', '', '',
+  'Bekasi', 'Jawa Barat', '17520', 'Hendra', 'I', '', '', '', 'IDR', '2026-12-03 00:00:00.000', 'BCA-001', 'Bank Central Asia', 'Jl. MH Thamrin 1, Jakarta',
+  80000, 0, 8000, 88000, 'Y', 'ADMIN', '2026-12-03 08:00:00.000');
 INSERT INTO ACT_DNCN_Detail (InvoiceNo, InvSeqNo, InvDesc, InvAmount, Status, NextProcess, EntUserID, EntTimestamp) VALUES
  ('DCN2611001', 1, 'Returned goods', 600000, 'Y', NULL, 'ADMIN', '2026-11-05 09:00:00.000'),
  ('DCN2611001', 2, 'Price correction', 400000, 'Y', NULL, 'ADMIN', '2026-11-05 09:00:00.000'),
  ('DCN2611002', 1, 'Damaged seed bags', 1500.50, 'Y', 'RCV-0001', 'USER1', '2026-11-10 10:00:00.000'),
  ('DCN2611003', 1, 'Steel plates', 500000, 'N', NULL, 'ADMIN', '2026-11-20 11:00:00.000'),
- ('DCN2612001', 1, 'Adjustment ADJ-001', 250000, 'Y', NULL, 'USER1', '2026-12-01 08:00:00.000');
+ ('DCN2612001', 1, 'Adjustment ADJ-001', 250000, 'Y', NULL, 'USER1', '2026-12-01 08:00:00.000'),
+ ('DCN2612002', 1, 'Bolts', 80000, 'Y', NULL, 'ADMIN', '2026-12-03 08:00:00.000');

@@ -14,11 +14,6 @@ Public Module Ui
     Private ReadOnly shown As New List(Of String)
     Private ReadOnly flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Public ReadOnly Property Forms As Object
-        Get
-            Return Global.AC103DNCN.My.MyProject.Forms
-        End Get
-    End Property
 
     Public ReadOnly Property Search As frmSearch
         Get
@@ -110,5 +105,18 @@ Public Module Ui
     Public Function Query(ByVal sql As String) As DataTable
         Return DAL.GetDataTable(sql)
     End Function
+
+End Module
+
+Public Module Notes
+
+    ''' <summary>Finds the note in the search window and opens it from the grid with a double click.</summary>
+    Public Sub Open(ByVal invoiceNo As String)
+        Search.Show()
+        Search.TxtInvoiceNo.Text = invoiceNo
+        Click(Search.btnSearch)
+        Search.GridSearch.CurrentCell = Search.GridSearch.Rows(0).Cells("InvoiceNo")
+        Raise(Search.GridSearch, "OnDoubleClick", EventArgs.Empty)
+    End Sub
 
 End Module
