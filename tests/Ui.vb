@@ -120,3 +120,39 @@ Public Module Notes
     End Sub
 
 End Module
+
+Public Module Filling
+
+    ''' <summary>Fills a new note's header: an AR credit note for C001 or an AP debit note for S002.</summary>
+    Public Sub FillHeader(ByVal ap As Boolean)
+        Entry.CbPostPeriod.SelectedValue = "202612"
+        If ap Then
+            Entry.RdAP.Checked = True
+            Pick(Entry.CbSupplier, "S002")
+            Entry.RdDebitNote.Checked = True
+            Entry.TxtPOReturn.Text = "PR-002"
+            Enter(Entry.TxtPOReturn)
+        Else
+            Entry.RdAR.Checked = True
+            Pick(Entry.CbCustomer, "C001")
+            Entry.RdCreditNote.Checked = True
+            Entry.TxtSlsNoReturn.Text = "SR-001"
+            Enter(Entry.TxtSlsNoReturn)
+        End If
+        Entry.TxtFPNo2.Text = "0200"
+        Pick(Entry.CbCurrency, If(ap, "USD", "IDR"))
+        Entry.TxtInvoiceDate.Text = "15/12/2026"
+        Raise(Entry.TxtInvoiceDate, "OnValidated", EventArgs.Empty)
+        If ap Then Entry.TxtDueDate.Text = "15/01/2027"
+        Pick(Entry.CbBankAccount, "BCA-001")
+    End Sub
+
+    ''' <summary>Types a line's description and amount (Enter formats it) and adds it.</summary>
+    Public Sub AddLine(ByVal description As String, ByVal amount As String)
+        Entry.TxtDescription.Text = description
+        Entry.TxtAmount.Text = amount
+        Enter(Entry.TxtAmount)
+        Click(Entry.btnAdd)
+    End Sub
+
+End Module
