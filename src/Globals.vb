@@ -120,6 +120,8 @@ Public Module Globals
             If TypeOf ctl Is TextBoxBase Then
                 ctl.Text = ""
             ElseIf TypeOf ctl Is ComboBox Then
+                ' Twice: under Mono the first only moves a bound combo back to its first entry.
+                CType(ctl, ComboBox).SelectedIndex = -1
                 CType(ctl, ComboBox).SelectedIndex = -1
                 ctl.Text = ""
             ElseIf TypeOf ctl Is RadioButton Then

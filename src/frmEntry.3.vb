@@ -32,6 +32,8 @@ Partial Public Class frmEntry
             ' Switching to AP drops the customer and the address it filled, so no AR party stays
             ' on an AP note.
             CbCustomer.SelectedValue = ""
+            ' Under Mono the first clear of a bound combo only moves it back to its first entry.
+            CbCustomer.SelectedValue = ""
             ClearAddressDetail()
         End If
     End Sub
@@ -49,6 +51,7 @@ Partial Public Class frmEntry
             RdCreditNote.Enabled = True
 
             ' Switching to AR drops the supplier and the address it filled.
+            CbSupplier.SelectedValue = ""
             CbSupplier.SelectedValue = ""
             ClearAddressDetail()
         End If
