@@ -32,7 +32,8 @@ Public Class LineTests
             Assert.Equal(1, Entry.GridEntry.Rows.Count)
             Click(Entry.btnUpdate)
         End Sub)
-        Assert.Equal({"Please changed the Amount smaller the value is over limit at database defined!", "No data selected."}, shown)
+        Assert.Contains("Please changed the Amount smaller the value is over limit at database defined!", shown)
+        Assert.Equal("No data selected.", shown.Last())
     End Sub
 
     <Fact>

@@ -92,6 +92,7 @@ Public Module Ui
 
     Public Sub Click(ByVal button As Button)
         Assert.True(button.Enabled, button.Name & " is disabled")
+        button.Select()
         button.PerformClick()
         Application.DoEvents()
     End Sub
@@ -149,7 +150,9 @@ Public Module Filling
 
     ''' <summary>Types a line's description and amount (Enter formats it) and adds it.</summary>
     Public Sub AddLine(ByVal description As String, ByVal amount As String)
+        Entry.TxtDescription.Select()
         Entry.TxtDescription.Text = description
+        Entry.TxtAmount.Select()
         Entry.TxtAmount.Text = amount
         Enter(Entry.TxtAmount)
         Click(Entry.btnAdd)

@@ -1,0 +1,27 @@
+Public Class ValidationTests
+
+    <Fact>
+    Public Sub Validation_EmptyMandatoryFieldUnknownComboTextAndBadDateAreRefusedInPlace()
+        Dim shown As List(Of String) = Ui.Run("USER1", Sub()
+            Search.Show()
+            Click(Search.btnNew)
+            Entry.CbPostPeriod.Text = ""
+            Enter(Entry.CbPostPeriod)
+            Assert.Same(Entry.CbPostPeriod, Entry.ActiveControl)
+            Entry.CbPostPeriod.Text = "209912"
+            Enter(Entry.CbPostPeriod)
+            Entry.CbPostPeriod.Text = "202612"
+            Enter(Entry.CbPostPeriod)
+            Assert.Equal("202612", Entry.CbPostPeriod.SelectedValue)
+            Entry.TxtInvoiceDate.Text = "31/02/2026"
+            Enter(Entry.TxtInvoiceDate)
+            Assert.Same(Entry.TxtInvoiceDate, Entry.ActiveControl)
+            Raise(Search.TxtInvoiceDateFrom, "OnValidated", EventArgs.Empty)
+            Search.TxtInvoiceDateFrom.Text = "01/13/2026"
+            Raise(Search.TxtInvoiceDateFrom, "OnValidated", EventArgs.Empty)
+        End Sub)
+        Assert.Equal({"Posting Period must be filled.", "209912 does not exist.", "Invoice Date is not a valid date (dd/MM/yyyy).",
+                      "Invoice Date From is not a valid date (dd/MM/yyyy)."}, shown)
+    End Sub
+
+End Class
