@@ -50,17 +50,23 @@ Public Module Globals
     End Function
 
     ''' <summary>
-    ''' An empty combo passes; typed text must be one of the list's entries, which it then selects.
+    ''' An empty combo passes; typed text must be one of the list's entries, shown or by its code (the
+    ''' boxes are only as long as the codes), and selects it.
     ''' </summary>
     Public Function validateComboBox(ByVal combo As ComboBox, ByVal caption As String, Optional ByVal master As String = "") As Boolean
         If combo.Text.Trim = "" Then Return True
         Dim index As Integer = combo.FindStringExact(combo.Text)
+        For i As Integer = 0 To combo.Items.Count - 1
+            If index < 0 AndAlso combo.ValueMember <> "" AndAlso String.Equals(CStr(combo.Items(i)(combo.ValueMember)), combo.Text.Trim, StringComparison.OrdinalIgnoreCase) Then index = i
+        Next
         If index < 0 Then
             ShowMessageBox("NOTEXIST", caption, "")
             combo.Select()
             Return False
         End If
-        If combo.SelectedIndex <> index Then combo.SelectedIndex = index
+        combo.SelectedIndex = index
+        ' Under Mono the key press that follows Enter clears the selection: select it again after it.
+        If combo.IsHandleCreated Then combo.BeginInvoke(New MethodInvoker(Sub() If combo.SelectedIndex <> index Then combo.SelectedIndex = index))
         Return True
     End Function
 
