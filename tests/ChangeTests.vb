@@ -34,6 +34,7 @@ Public Class ChangeTests
             Entry.txtDiscount.Text = "1"
             Enter(Entry.txtDiscount)
             DAL.runExecuteQuery("UPDATE ACT_DNCN_Header SET Contact = Contact WHERE InvoiceNo = 'DCN2611001'")
+            DAL.transacResult = True ' as after an earlier save in this session
             Click(Entry.btnSave)
             Assert.True(Entry.btnSave.Enabled)
             Click(Entry.btnCancel)
