@@ -547,9 +547,9 @@ Partial Public Class frmEntry
                 If Not IsDBNull(dt.Rows(0)("CustomerSection")) Then
                     TxtCustomerSection.Text = dt.Rows(0)("CustomerSection")
                 End If
-                ' Same prefix rule as for suppliers. fpNo1 is not updated here, so VAT follows
-                ' whatever value it already holds.
+                ' Same prefix and VAT rule as for suppliers.
                 If Not IsDBNull(dt.Rows(0)("IncludeTaxFlag")) Then
+                    fpNo1 = dt.Rows(0)("IncludeTaxFlag")
                     If dt.Rows(0)("IncludeTaxFlag") = "N" Then
                         TxtFPNo1.Text = "070."
                     Else

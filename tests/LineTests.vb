@@ -9,7 +9,7 @@ Public Class LineTests
         Dim shown As List(Of String) = Ui.Run("USER1", Sub()
             Search.Show()
             Click(Search.btnNew)
-            FillHeader(False)
+            FillHeader("C001")
             AddLine("A", "100000")
             AddLine("B", "50000")
             Assert.Equal({"1", "2"}, Entry.GridEntry.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("SeqNo").Value)))
@@ -37,13 +37,16 @@ Public Class LineTests
     End Sub
 
     <Fact>
-    Public Sub Lines_CarryNoVATForAPartyWithTaxFlagN()
+    Public Sub Lines_CarryVATOnlyForAPartyWhoseTaxFlagIsNotN()
         Ui.Run("USER1", Sub()
             Search.Show()
-            Click(Search.btnNew)
-            FillHeader(True)
-            AddLine("A", "1000")
-            Assert.Equal({"1,000.00", "0.00", "1,000.00"}, Totals())
+            For Each party As String In {"C002", "S002", "C001"}
+                Click(Search.btnNew)
+                FillHeader(party)
+                AddLine("A", "1000")
+                Assert.Equal(If(party = "C001", 100D, 0D), CDec(Entry.txtVat.Text))
+                Click(Entry.btnCancel)
+            Next
         End Sub)
     End Sub
 

@@ -32,7 +32,7 @@ Public Class NewNoteTests
             For Each ap As Boolean In {False, True}
                 Search.Show()
                 Click(Search.btnNew)
-                FillHeader(ap)
+                FillHeader(If(ap, "S002", "C001"))
                 AddLine("First line", If(ap, "1000.5", "150000"))
                 AddLine("Second line", If(ap, "20", "50000"))
                 Click(Entry.btnSave)
@@ -66,7 +66,7 @@ Public Class NewNoteTests
         Dim shown As List(Of String) = Ui.Run("USER1", Sub()
             Search.Show()
             Click(Search.btnNew)
-            FillHeader(False)
+            FillHeader("C001")
             Click(Entry.btnSave)
             Entry.CbBankAccount.SelectedIndex = -1
             Entry.CbBankAccount.Text = ""

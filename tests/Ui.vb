@@ -124,22 +124,19 @@ End Module
 
 Public Module Filling
 
-    ''' <summary>Fills a new note's header: an AR credit note for C001 or an AP debit note for S002.</summary>
-    Public Sub FillHeader(ByVal ap As Boolean)
+    ''' <summary>
+    ''' Fills a new note's header for the party: an AP debit note in USD for a supplier (S...), an AR credit
+    ''' note in IDR for a customer (C...), each with that party's return.
+    ''' </summary>
+    Public Sub FillHeader(ByVal party As String)
+        Dim ap As Boolean = party.StartsWith("S")
         Entry.CbPostPeriod.SelectedValue = "202612"
-        If ap Then
-            Entry.RdAP.Checked = True
-            Pick(Entry.CbSupplier, "S002")
-            Entry.RdDebitNote.Checked = True
-            Entry.TxtPOReturn.Text = "PR-002"
-            Enter(Entry.TxtPOReturn)
-        Else
-            Entry.RdAR.Checked = True
-            Pick(Entry.CbCustomer, "C001")
-            Entry.RdCreditNote.Checked = True
-            Entry.TxtSlsNoReturn.Text = "SR-001"
-            Enter(Entry.TxtSlsNoReturn)
-        End If
+        If ap Then Entry.RdAP.Checked = True Else Entry.RdAR.Checked = True
+        Pick(If(ap, Entry.CbSupplier, Entry.CbCustomer), party)
+        If ap Then Entry.RdDebitNote.Checked = True Else Entry.RdCreditNote.Checked = True
+        Dim returnNo As TextBox = If(ap, Entry.TxtPOReturn, Entry.TxtSlsNoReturn)
+        returnNo.Text = If(ap, "PR-", "SR-") & party.Substring(1)
+        Enter(returnNo)
         Entry.TxtFPNo2.Text = "0200"
         Pick(Entry.CbCurrency, If(ap, "USD", "IDR"))
         Entry.TxtInvoiceDate.Text = "15/12/2026"
