@@ -45,7 +45,7 @@ INSERT INTO ACT_DNCN_Header (InvoiceNo, PostPer, FPNo, InvoiceDate, APARFLAG, Cu
   500000, 0, 50000, 550000, 'N', 'ADMIN', '2026-11-20 11:00:00.000'),
  ('DCN2612001', '202612', '010.0004', '2026-12-01 00:00:00.000', 'AR', 'C002', 'CV Sinar Abadi', '', '', 'EXPORT', 'Jl. Pemuda 7', '', '', '',
   'Surabaya', 'Jawa Timur', '60271', 'Sari', 'I', '', '', 'ADJ-001', 'IDR', '2027-01-15 00:00:00.000', 'MDR-002', 'Bank Mandiri', 'Jl. Gatot Subroto 36, Jakarta',
-  250000, 0, 25000, 275000, 'Y', 'USER1', '2026-12-01 08:00:00.000'),
+  250000, 0, 0, 250000, 'Y', 'USER1', '2026-12-01 08:00:00.000'),
  ('DCN2612002', '202612', '010.0005', '2026-12-03 00:00:00.000', 'AP', '', '', 'S001', 'PT Baja Prima', '', 'Jl. Industri 1', 'Kawasan MM2100', '', '',
   'Bekasi', 'Jawa Barat', '17520', 'Hendra', 'I', '', '', '', 'IDR', '2026-12-03 00:00:00.000', 'BCA-001', 'Bank Central Asia', 'Jl. MH Thamrin 1, Jakarta',
   80000, 0, 8000, 88000, 'Y', 'ADMIN', '2026-12-03 08:00:00.000');

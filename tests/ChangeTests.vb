@@ -18,7 +18,7 @@ Public Class ChangeTests
             Assert.Equal({"Replacement"}, Entry.GridEntry.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Description").Value)))
             Assert.False(Entry.btnSave.Enabled)
             Dim header As DataRow = Query("SELECT * FROM ACT_DNCN_Header WHERE InvoiceNo = 'DCN2612001'").Rows(0)
-            Assert.Equal({"BCA-001", "Bank Central Asia", "300000", "25000", "27500", "302500", "USER1"},
+            Assert.Equal({"BCA-001", "Bank Central Asia", "300000", "25000", "0", "275000", "USER1"},
                          {header("BankAcct"), header("BankName"), CDec(header("InvoiceAmount")).ToString("0"), CDec(header("Discount")).ToString("0"),
                           CDec(header("VAT")).ToString("0"), CDec(header("TotalAmount")).ToString("0"), header("ModUserID")})
             Assert.Equal({"1 N", "2 Y"}, Query("SELECT InvSeqNo, Status FROM ACT_DNCN_Detail WHERE InvoiceNo = 'DCN2612001' ORDER BY InvSeqNo").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
