@@ -3,8 +3,8 @@
 # on data/ACCOUNTING.db (port 14333, as src/App.config says) when it is not running.
 set -eu
 cd "$(dirname "$0")"
-[ -f src/bin/Debug/net48/AC03DNCN.exe ] || dotnet build src/AC103DNCN.vbproj -v q -nologo
-[ -f stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll ] || dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo
+dotnet build src/AC103DNCN.vbproj -v q -nologo > /dev/null
+dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo > /dev/null
 if ! (echo > /dev/tcp/127.0.0.1/14333) 2>/dev/null; then
   mkdir -p data
   dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll 14333 data/ACCOUNTING.db db &
