@@ -3,7 +3,10 @@
 ''' </summary>
 Public Module DAL
 
-    ''' <summary>True when the last executeMultiQuery ran every statement and committed.</summary>
+    ''' <summary>
+    ''' True when the last save's executeMultiQuery ran every statement and committed; False when
+    ''' the save stopped before it.
+    ''' </summary>
     Public transacResult As Boolean
 
     Public Function GetDataTable(ByVal sql As String, ByVal ParamArray parameters() As SqlParameter) As DataTable

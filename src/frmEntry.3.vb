@@ -159,12 +159,12 @@ Partial Public Class frmEntry
             End If
             If RdDebitNote.Checked = True Then
                 If validateMandatory(Me.RdDebitNote, "Note Type") Then
-                    TxtPOReturn.Select()
+                    If RdAR.Checked = True Then TxtSlsNoReturn.Select() Else TxtPOReturn.Select()
                 End If
             End If
             If RdCreditNote.Checked = True Then
                 If validateMandatory(Me.RdCreditNote, "Note Type") Then
-                    TxtSlsNoReturn.Select()
+                    If RdAP.Checked = True Then TxtPOReturn.Select() Else TxtSlsNoReturn.Select()
                 End If
             End If
         End If
@@ -453,7 +453,7 @@ Partial Public Class frmEntry
     End Sub
 
     Private Sub GetSupplierDetail(ByVal supplierCd As String)
-        If supplierCd.Length > 0 Then
+        If Len(supplierCd) > 0 Then
             Dim dt As DataTable = ac03.FindSupplier(supplierCd)
 
             If dt.Rows.Count > 0 Then
@@ -516,7 +516,7 @@ Partial Public Class frmEntry
     Private Sub GetCustomerDetail(ByVal custCd As String)
         ' Unlike the supplier version, the code is trimmed first, so a blank code skips the
         ' lookup.
-        If custCd.Trim.Length > 0 Then
+        If Trim(custCd).Length > 0 Then
             Dim dt As DataTable = ac03.FindCustomer(custCd)
 
             If dt.Rows.Count > 0 Then
@@ -612,9 +612,9 @@ Partial Public Class frmEntry
             End If
         Next
 
-        ' An empty discount counts as zero and the box is set to "0", so later recomputes read a
-        ' number.
-        If txtDiscount.Text.Length > 0 Then
+        ' An empty discount, or one that is no number, counts as zero and the box is set to "0",
+        ' so later recomputes read a number.
+        If IsNumeric(txtDiscount.Text) Then
             discount = txtDiscount.Text
         Else
             txtDiscount.Text = "0"
@@ -637,6 +637,10 @@ Partial Public Class frmEntry
         ' An empty TxtSeqNo means no grid line has been loaded into the editor.
         If TxtSeqNo.Text = "" Then
             ShowMessageBox("NODATASELECTED", "", "")
+        ElseIf TxtAmount.Text <> "" And Not IsNumeric(TxtAmount.Text) Then
+            ' Refused as in validationAddDetail: HitungTotalDetail cannot add it.
+            ShowMessageBox("COMMONMSG", "Amount", "is not a valid number.")
+            TxtAmount.Select()
         Else
             Dim grossAmount As Decimal = 0
             Dim discount As Decimal = 0

@@ -237,7 +237,7 @@ Partial Public Class frmEntry
         validationAddDetail = False
         Dim tempAmount As Double = 0
 
-        If Not TxtAmount.Text.Trim = "" Then
+        If IsNumeric(TxtAmount.Text) Then
             tempAmount = TxtAmount.Text
         End If
 
@@ -271,6 +271,10 @@ Partial Public Class frmEntry
             validationAddDetail = False
         ElseIf TxtAmount.Text.Length <= 0 Then
             ShowMessageBox("MANDATORY", "Amount", "")
+            TxtAmount.Select()
+            validationAddDetail = False
+        ElseIf Not IsNumeric(TxtAmount.Text) Then
+            ShowMessageBox("COMMONMSG", "Amount", "is not a valid number.")
             TxtAmount.Select()
             validationAddDetail = False
 
@@ -406,6 +410,12 @@ Partial Public Class frmEntry
             headerFound = Nothing
             transaction.Rollback()
         End Try
+        con.Close()
+        ' Without the note's number nothing is saved, and the save counts as failed.
+        If IsNothing(headerFound) Then
+            DAL.transacResult = False
+            Exit Sub
+        End If
 
 
         If GridEntry.Rows.Count > 0 Then

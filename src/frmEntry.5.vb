@@ -294,6 +294,13 @@ Partial Public Class frmEntry
                 Exit Sub
             End If
 
+            ' Text that is no number (two points, or a point alone) is refused as an amount over
+            ' the limit is.
+            If Not IsNumeric(TxtAmount.Text) Then
+                ShowMessageBox("COMMONMSG", "Amount", "is not a valid number.")
+                TxtAmount.Select()
+                Exit Sub
+            End If
             Dim cAmount As Double = CDbl(TxtAmount.Text)
             ' Values above 99,999,999,999.99 stay unformatted and focus returns to the box. The
             ' currency must be chosen before this check runs.

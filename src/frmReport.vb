@@ -18,4 +18,9 @@ Public Class frmReport
             crViewer.Show()
         End If
     End Sub
+
+    Private Sub frmReport_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The report document holds an engine job until it is closed.
+        If TypeOf crViewer.ReportSource Is ReportDocument Then CType(crViewer.ReportSource, ReportDocument).Close()
+    End Sub
 End Class

@@ -195,7 +195,6 @@ Public Class frmSearch
 
     Private Sub GridSearch_DoubleClick(sender As Object, e As EventArgs) Handles GridSearch.DoubleClick
 
-        stateEntry = stateSearch
         stateList = "search"
         btnFlag(Me)
 
@@ -210,6 +209,8 @@ Public Class frmSearch
             ShowMessageBox("CANCELEDIT", "", "")
 
         Else
+            ' Only now, so a note being entered or edited keeps its state.
+            stateEntry = stateSearch
 
             ' Rows are cleared before the selected note number is read and loaded.
             frmEntry.GridEntry.Rows.Clear()

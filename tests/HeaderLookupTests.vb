@@ -40,10 +40,26 @@ Public Class HeaderLookupTests
             Entry.TxtSlsNoReturn.Text = "SR-002"
             Pick(Entry.CbCustomer, "C001")
             Assert.Equal({"C002", "Jl. Pemuda 7"}, {Entry.CbCustomer.SelectedValue, Entry.TxtAddr1.Text})
+            ' A return of an inactive party, who is not in the list, is not taken.
+            DAL.runExecuteQuery("INSERT INTO MST_Supplier (SupplierCode, SupplierName, Status) VALUES ('S009', 'CV Tutup', 'N')")
+            DAL.runExecuteQuery("INSERT INTO MST_Customer (CustomerCode, CustomerName, Status) VALUES ('C009', 'PT Tutup', 'N')")
+            DAL.runExecuteQuery("INSERT INTO QC_Purchase_Return VALUES ('PR-009', 'S009'); INSERT INTO QC_Sales_Return VALUES ('SR-009', 'C009')")
+            Click(Entry.btnCancel)
+            Click(Entry.btnNew)
+            Entry.RdAP.Checked = True
+            Entry.RdDebitNote.Checked = True
+            Entry.TxtPOReturn.Text = "PR-009"
+            Enter(Entry.TxtPOReturn)
+            Entry.RdAR.Checked = True
+            Entry.RdCreditNote.Checked = True
+            Entry.TxtSlsNoReturn.Text = "SR-009"
+            Enter(Entry.TxtSlsNoReturn)
+            Assert.Equal({"", "", ""}, {Entry.CbSupplier.Text, Entry.CbCustomer.Text, Entry.TxtAddr1.Text})
         End Sub)
         Assert.Equal({"Supplier Code: S001 with Purchase Return No PR-002 does not exist.",
                       "Supplier Code: S001 with Purchase Return No PR-002 does not exist.",
-                      "Customer Code: C001 with Sales Return No: SR-002 does not exist."}, shown)
+                      "Customer Code: C001 with Sales Return No: SR-002 does not exist.",
+                      "Purchase Return No does not exist.", "Sales Return No does not exist."}, shown)
     End Sub
 
     <Fact>

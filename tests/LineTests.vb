@@ -25,6 +25,18 @@ Public Class LineTests
             Entry.GridEntry.Rows(1).Selected = True
             Click(Entry.btnRemove)
             Assert.Equal(1, Entry.GridEntry.Rows.Count)
+            ' Text that is no number is refused by the box, by Add and by Update; as a discount it counts as zero.
+            AddLine("Two points", "1.2.3")
+            Raise(Entry.GridEntry, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
+            Entry.TxtAmount.Select()
+            Entry.TxtAmount.Text = "."
+            Click(Entry.btnUpdate)
+            Assert.Equal({"1", "200,000"}, {Entry.GridEntry.Rows.Count.ToString, Entry.GridEntry.Rows(0).Cells("Amount").Value})
+            Entry.TxtAmount.Text = "200000"
+            Click(Entry.btnUpdate)
+            Entry.txtDiscount.Text = "1.2.3"
+            Enter(Entry.txtDiscount)
+            Assert.Equal({"0", "200,000", "20,000", "220,000"}, {Entry.txtDiscount.Text}.Concat(Totals()))
             Entry.txtDiscount.Text = "50000"
             Enter(Entry.txtDiscount)
             Assert.Equal({"200,000", "15,000", "165,000"}, Totals())
@@ -32,6 +44,7 @@ Public Class LineTests
             Assert.Equal(1, Entry.GridEntry.Rows.Count)
             Click(Entry.btnUpdate)
         End Sub)
+        Assert.Contains("Amount is not a valid number.", shown)
         Assert.Contains("Please changed the Amount smaller the value is over limit at database defined!", shown)
         Assert.Equal("No data selected.", shown.Last())
     End Sub

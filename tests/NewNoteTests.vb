@@ -26,6 +26,8 @@ Public Class NewNoteTests
     Public Sub Save_ANewARCreditNoteAndANewAPDebitNoteUnderTheNextNumbers()
         Dim prefix As String = "DCN" & Date.Now.ToString("yyMM")
         Dim shown As List(Of String) = Ui.Run("USER1", Sub()
+            ' One pooled connection: a save that leaves its own open cannot finish.
+            ConnectionString &= ";Max Pool Size=1;Connect Timeout=3"
             Dim before As Integer = Query("SELECT InvoiceNo FROM ACT_DNCN_Header WHERE InvoiceNo LIKE '" & prefix & "%'").Rows.Count
             Dim last As Object = Query("SELECT MAX(InvoiceNo) AS n FROM ACT_DNCN_Header WHERE InvoiceNo LIKE '" & prefix & "%'").Rows(0)("n")
             Dim expected As Integer = If(IsDBNull(last), 1, CInt(CStr(last).Substring(7)) + 1)

@@ -12,6 +12,9 @@ Public Class WindowTests
                          {header.Rows(0).Cells("InvoiceNo").Value, header.Rows(0).Cells("CustomerName").Value, header.Rows(0).Cells("Address1").Value,
                           CDec(header.Rows(0).Cells("TotalAmount").Value).ToString("0")})
             Assert.Equal({"Returned goods", "Price correction"}, lines.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("InvDesc").Value)))
+            Dim document = CType(report.crViewer.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+            report.Close()
+            Assert.Null(document.FileName)
         End Sub)
     End Sub
 

@@ -1,6 +1,6 @@
 ' STAND-IN for the Crystal Reports engine and viewer, which cannot be had here. It renders no
-' report: ReportDocument checks that the report file exists and keeps the data handed to it, and
-' the viewer shows that data, table by table, in plain grids.
+' report: ReportDocument checks that the report file exists and keeps the data handed to it until
+' it is closed, and the viewer shows that data, table by table, in plain grids.
 Imports System.Data
 Imports System.Windows.Forms
 
@@ -25,6 +25,12 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
 
         Public Sub SetDataSource(ByVal dataSet As DataSet)
             DataSource = dataSet
+        End Sub
+
+        ''' <summary>Lets go of the report file and its data, as the engine ends the report's job.</summary>
+        Public Sub Close()
+            FileName = Nothing
+            DataSource = Nothing
         End Sub
     End Class
 End Namespace
