@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Builds the program and its tests, starts the SQL Server stand-in on a fresh copy of the
 # database (port 14334, as tests/App.config says) and runs every test under Xvfb.
-set -eu
+set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo
 dotnet build tests/AC03DNCN.Tests.vbproj -v q -nologo
