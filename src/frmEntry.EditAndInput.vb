@@ -83,7 +83,7 @@ Partial Public Class frmEntry
                     ' value leaves TxtFPNo1 unchanged.
                     If Not IsDBNull(dt.Rows(0)("IncludeTaxFlag")) Then
                         ' Kept for the VAT of the lines, as GetSupplierDetail and GetCustomerDetail keep it.
-                        fpNo1 = dt.Rows(0)("IncludeTaxFlag")
+                        includeTaxFlag = dt.Rows(0)("IncludeTaxFlag")
                         If dt.Rows(0)("IncludeTaxFlag") = "yes" Then
                             TxtFPNo1.Text = "010."
                         ElseIf dt.Rows(0)("IncludeTaxFlag") = "no" Then
@@ -111,7 +111,7 @@ Partial Public Class frmEntry
                     If Not IsDBNull(dt.Rows(0)("Contact")) Then TxtContactName.Text = dt.Rows(0)("Contact")
                     If Not IsDBNull(dt.Rows(0)("CustomerSection")) Then TxtCustomerSection.Text = dt.Rows(0)("CustomerSection")
                     If Not IsDBNull(dt.Rows(0)("IncludeTaxFlag")) Then
-                        fpNo1 = dt.Rows(0)("IncludeTaxFlag")
+                        includeTaxFlag = dt.Rows(0)("IncludeTaxFlag")
                         If dt.Rows(0)("IncludeTaxFlag") = "yes" Then
                             TxtFPNo1.Text = "010."
                         ElseIf dt.Rows(0)("IncludeTaxFlag") = "no" Then

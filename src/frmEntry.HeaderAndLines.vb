@@ -484,8 +484,8 @@ Partial Public Class frmEntry
                     TxtContactName.Text = dt.Rows(0)("Contact")
                 End If
                 If Not IsDBNull(dt.Rows(0)("IncludeTaxFlag")) Then
-                    ' fpNo1 keeps the raw flag. HitungTotalDetail skips VAT when it is "N".
-                    fpNo1 = dt.Rows(0)("IncludeTaxFlag")
+                    ' includeTaxFlag keeps the raw flag. HitungTotalDetail skips VAT when it is "N".
+                    includeTaxFlag = dt.Rows(0)("IncludeTaxFlag")
                     ' "N" gives prefix "070.". Any other value, or DBNull, gives "010.".
                     If dt.Rows(0)("IncludeTaxFlag") = "N" Then
                         TxtFPNo1.Text = "070."
@@ -549,7 +549,7 @@ Partial Public Class frmEntry
                 End If
                 ' Same prefix and VAT rule as for suppliers.
                 If Not IsDBNull(dt.Rows(0)("IncludeTaxFlag")) Then
-                    fpNo1 = dt.Rows(0)("IncludeTaxFlag")
+                    includeTaxFlag = dt.Rows(0)("IncludeTaxFlag")
                     If dt.Rows(0)("IncludeTaxFlag") = "N" Then
                         TxtFPNo1.Text = "070."
                     Else
@@ -622,9 +622,9 @@ Partial Public Class frmEntry
         txtTotAmount.Text = FormattingNoDecimalValue(grossAmount, False, True)
 
         ' VAT is 10% of the amount after discount. For example, gross 1,000,000 with discount
-        ' 100,000 gives VAT 90,000 and grand total 990,000. With fpNo1 = "N", VAT is 0 and the
-        ' grand total is 900,000.
-        If fpNo1 <> "N" Then
+        ' 100,000 gives VAT 90,000 and grand total 990,000. With includeTaxFlag = "N", VAT is 0
+        ' and the grand total is 900,000.
+        If includeTaxFlag <> "N" Then
             vatAmount = ((grossAmount - discount) / 100) * 10
         End If
         grandTotal = (grossAmount - discount) + vatAmount

@@ -85,6 +85,6 @@ Partial Public Class frmEntry
     ''' A class-level Dim is Private, so every partial part of frmEntry can read it but nothing
     ''' outside can. It holds Nothing until something assigns it.
     ''' </summary>
-    Dim fpNo1 As String
+    Dim includeTaxFlag As String
 
 End Class

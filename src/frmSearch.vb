@@ -116,7 +116,7 @@ Public Class frmSearch
         lblCurrentTime.Text = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
+    Private Sub btnSearch_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
 
         refreshData()
 
