@@ -167,7 +167,7 @@ Partial Public Class frmEntry
             Dim dbTime = System.Text.Encoding.Default.GetString(dr.Rows(0).Item("Timestamp"))
             If timeStamp.Equals(dbTime) Then
 
-                Dim c As String = MsgBox(SysMsg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, SysMsg.fGetmessageType("YESNODEL"))
+                Dim c As MsgBoxResult = MsgBox(SysMsg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, SysMsg.fGetmessageType("YESNODEL"))
                 If c = vbYes Then
                     btnFlag(Me)
 
@@ -443,35 +443,11 @@ Partial Public Class frmEntry
 
         Dim commandCollection As New List(Of String)
 
-        Dim FPNumber As String = TxtFPNo1.Text + TxtFPNo2.Text
-
-        Dim flagAP As String = ""
-
-
-
-        If RdAP.Checked Then
-            flagAP = "AP"
-        ElseIf RdAR.Checked Then
-            flagAP = "AR"
-
-        End If
-
-
-        Dim CreditDebitFlag As String = ""
-        If RdInvoice.Checked Then
-            CreditDebitFlag = "I"
-        ElseIf RdDebitNote.Checked Then
-            CreditDebitFlag = "D"
-        ElseIf RdCreditNote.Checked Then
-            CreditDebitFlag = "C"
-        End If
-
-
         Dim dr = ac03.GetTimeStamp(DNCNUmber)
         Dim dbTime = System.Text.Encoding.Default.GetString(dr.Rows(0).Item("Timestamp"))
         If timeStamp.Equals(dbTime) Then
 
-            Dim stat As Boolean = ac03.UpdateHeader(DNCNUmber, CbBankAccount.SelectedValue, TxtBankName.Text, txtBankAddress.Text, txtTotAmount.Text.Replace(",", ""), txtDiscount.Text.Replace(",", ""),
+            ac03.UpdateHeader(DNCNUmber, CbBankAccount.SelectedValue, TxtBankName.Text, txtBankAddress.Text, txtTotAmount.Text.Replace(",", ""), txtDiscount.Text.Replace(",", ""),
                             txtVat.Text.Replace(",", ""), txtGrandTotal.Text.Replace(",", ""), "Y", strUserLogin)
 
 
@@ -482,7 +458,7 @@ Partial Public Class frmEntry
                     Dim strDetail As String = ""
                     If GridEntry.Rows(detailDrNote).Cells("Stats").Value = "N" Then
 
-                        strDetail = ac03.SaveDetail(DNCNUmber.ToString,
+                        strDetail = ac03.SaveDetail(DNCNUmber,
                                                                  GridEntry.Rows(detailDrNote).Cells("SeqNo").Value,
                                                                  GridEntry.Rows(detailDrNote).Cells("Description").Value,
                                                                  GridEntry.Rows(detailDrNote).Cells("Amount").Value.ToString().Replace(",", ""),
@@ -493,7 +469,7 @@ Partial Public Class frmEntry
                     ElseIf GridEntry.Rows(detailDrNote).Cells("Stats").Value = "U" Then
 
 
-                        strDetail = ac03.UpdateDetail(DNCNUmber.ToString,
+                        strDetail = ac03.UpdateDetail(DNCNUmber,
                                                                  GridEntry.Rows(detailDrNote).Cells("SeqNo").Value,
                                                                  GridEntry.Rows(detailDrNote).Cells("Description").Value,
                                                                  GridEntry.Rows(detailDrNote).Cells("Amount").Value.ToString().Replace(",", ""),
@@ -502,7 +478,7 @@ Partial Public Class frmEntry
 
                     ElseIf GridEntry.Rows(detailDrNote).Cells("Stats").Value = "D" Then
 
-                        strDetail = ac03.UpdateDetail(DNCNUmber.ToString,
+                        strDetail = ac03.UpdateDetail(DNCNUmber,
                                                                  GridEntry.Rows(detailDrNote).Cells("SeqNo").Value,
                                                                  GridEntry.Rows(detailDrNote).Cells("Description").Value,
                                                                  GridEntry.Rows(detailDrNote).Cells("Amount").Value.ToString().Replace(",", ""),

@@ -564,11 +564,6 @@ Partial Public Class frmEntry
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         If validationAddDetail() = True Then
-            Dim grossAmount As Decimal = 0
-            Dim discount As Decimal = 0
-            Dim vatAmount As Decimal = 0
-            Dim grandTotal As Decimal = 0
-
             Dim seqNo As Integer = GetSeqNo()
 
             ' Rows.Count before the Add is taken as the index of the appended row.
@@ -642,11 +637,6 @@ Partial Public Class frmEntry
             ShowMessageBox("COMMONMSG", "Amount", "is not a valid number.")
             TxtAmount.Select()
         Else
-            Dim grossAmount As Decimal = 0
-            Dim discount As Decimal = 0
-            Dim vatAmount As Decimal = 0
-            Dim grandTotal As Decimal = 0
-
             ' TxtGridRow holds the grid index as text and is converted implicitly when used as a
             ' row index.
             Dim rw As String = TxtGridRow.Text

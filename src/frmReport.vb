@@ -8,10 +8,8 @@ Public Class frmReport
             ' The report file must sit in a Reports folder beside the executable.
             Dim crPath As String = Application.StartupPath + "\Reports\" + "AC03DNCN-Report.rpt"
             Dim crReportDocument As New ReportDocument
-            Dim Fullpath As String = Application.StartupPath + "\"
 
-            Dim ds As New DataSet
-            ds = ac03.Print(DNCNUmber, strUserLogin, "ReportSet")
+            Dim ds As DataSet = ac03.Print(DNCNUmber, strUserLogin, "ReportSet")
             crReportDocument.Load(crPath)
             crReportDocument.SetDataSource(ds)
             crViewer.ReportSource = crReportDocument
