@@ -243,9 +243,9 @@ Partial Public Class frmEntry
 
     Private Sub TxtAmount_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtAmount.KeyPress
         If Not IsNumericOnly(e.KeyChar) Then
-            ' Besides what IsNumericOnly accepts, only backspace (Chr 8) and "." get through.
+            ' Besides what IsNumericOnly accepts, only backspace and "." get through.
             ' Every other key is dropped.
-            If e.KeyChar = Chr(8) Or e.KeyChar = "." Then
+            If e.KeyChar = ControlChars.Back Or e.KeyChar = "." Then
                 e.Handled = False
             Else
                 e.Handled = True
@@ -274,7 +274,7 @@ Partial Public Class frmEntry
 
     Private Sub txtDiscount_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDiscount.KeyPress
         If Not IsNumericOnly(e.KeyChar) Then
-            If e.KeyChar = Chr(8) Or e.KeyChar = "." Then
+            If e.KeyChar = ControlChars.Back Or e.KeyChar = "." Then
                 e.Handled = False
             Else
                 e.Handled = True

@@ -3,12 +3,6 @@ Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class frmEntry
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Scenario A01
-    ''' </summary>
-    ''' <param name="sender"></param>
-    ''' <param name="e"></param>
-    ''' <remarks></remarks>
     Private Sub TxtSlsNoReturn_Validated(sender As System.Object, e As System.EventArgs) Handles TxtSlsNoReturn.Validated
         ' A blank number skips every check, so an empty field raises no message here.
         If TxtSlsNoReturn.Text.Trim().Length > 0 Then
@@ -32,13 +26,6 @@ Partial Public Class frmEntry
         End If
     End Sub
 
-    ''' <summary>
-    ''' Scenario B01
-    ''' Scenario A01
-    ''' </summary>
-    ''' <param name="sender"></param>
-    ''' <param name="e"></param>
-    ''' <remarks></remarks>
     Private Sub TxtPOReturn_Validated(sender As System.Object, e As System.EventArgs) Handles TxtPOReturn.Validated
         ' This follows the same rules as the sales return field, with the supplier in place of the
         ' customer.
@@ -76,12 +63,6 @@ Partial Public Class frmEntry
         TxtContactName.Clear()
     End Sub
 
-    ''' <summary>
-    ''' Scenario B04
-    ''' </summary>
-    ''' <param name="sender"></param>
-    ''' <param name="e"></param>
-    ''' <remarks></remarks>
     Private Sub CbSupplier_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles CbSupplier.KeyUp
         ' KeyUp fires on every key release, so this runs each time a key is released while the box
         ' text is blank, not only once.
@@ -96,12 +77,6 @@ Partial Public Class frmEntry
         End If
     End Sub
 
-    ''' <summary>
-    ''' Scenario A03
-    ''' </summary>
-    ''' <param name="sender"></param>
-    ''' <param name="e"></param>
-    ''' <remarks></remarks>
     Private Sub CbCustomer_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles CbCustomer.KeyUp
         If CbCustomer.Text.Trim = "" Then
             ClearAddressDetail()

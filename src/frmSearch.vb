@@ -126,7 +126,7 @@ Public Class frmSearch
 
     Public Sub refreshData()
 
-        stateList = "search"
+        stateList = stateSearch
         btnFlag(Me)
 
         Dim dtDNCNSearch As DataTable
@@ -195,7 +195,7 @@ Public Class frmSearch
 
     Private Sub GridSearch_DoubleClick(sender As Object, e As EventArgs) Handles GridSearch.DoubleClick
 
-        stateList = "search"
+        stateList = stateSearch
         btnFlag(Me)
 
         If GridSearch.Rows.Count = 0 Then Exit Sub
@@ -246,9 +246,9 @@ Public Class frmSearch
 
     Private Sub frmSearch_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
-        ' Closing is blocked while stateEntry is not "search". If the CANCELEDIT message is
+        ' Closing is blocked while stateEntry is not stateSearch. If the CANCELEDIT message is
         ' missing, the form closes without writing the exit timestamp.
-        If Not stateEntry = "search" Then
+        If Not stateEntry = stateSearch Then
 
             If Not IsNothing(SysMsg.fGetSysMessage("", "", "CANCELEDIT")) Then
                 MessageBox.Show(SysMsg.fGetSysMessage("", "", "CANCELEDIT"), SysMsg.fGetmessageType("CANCELEDIT"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
